@@ -286,6 +286,19 @@ public class List : IList
 		return null;  // specified position not found
 	}
 
+	internal int _index(Node n)
+	{
+		// returns the ordinal index of a node
+		Enumerator iter = new Enumerator(this);
+		int i = 0;
+		for (; iter.MoveNext(); i++)
+		{
+			if (Object.ReferenceEquals(n, iter.CurrentNode))
+				return i;
+		}
+		return -1;
+	}
+
 	private int _insert(int position, object o)
 	{
 		Node n = new Node(o);
@@ -301,10 +314,8 @@ public class List : IList
 		r.Pred.Succ = n;
 		r.Pred = n;
 
-		// The returned index is looked up again by IndexOf, so if an equal item already sits
-		// earlier, the earlier index is reported; in the base List an equal item is the same
-		// reference.
-		int i = IndexOf(n.Object);
+		// The returned index is the new node's own position, even when an equal item sits earlier.
+		int i = _index(n);
 		OnAdded(i);
 		return i;
 	}
@@ -313,9 +324,8 @@ public class List : IList
 	{
 		Object o = n.Object;
 		PreRemove(o);
-		// The index is taken before unlinking, while the node is still reachable; after unlinking
-		// IndexOf would report -1 or a later duplicate.
-		int i = IndexOf(o);
+		// The index is the node's own position, taken before unlinking while it is still reachable.
+		int i = _index(n);
 
 		n.Pred.Succ = n.Succ;
 		n.Succ.Pred = n.Pred;

@@ -61,6 +61,65 @@ Partial Friend Class frmIgnition
 
     End Sub
 
+    Private Sub dibujar2D()
+
+        dibujar(grd0, pic)
+
+    End Sub
+
+    Private Sub dibujar1()
+
+        dibujar(grd2, pic2)
+
+    End Sub
+
+    '*************************************************************************
+    '
+    '       Dibuja la curva de ctl (columna 1 frente a columna 0) en caja
+    '
+    '*******************************************************************************
+    Private Sub dibujar(ByVal ctl As grid, ByVal caja As PictureBox)
+
+        Dim bmp As New Bitmap(caja.ClientSize.Width, caja.ClientSize.Height)
+        Dim g As Graphics = Graphics.FromImage(bmp)
+        Dim minx, maxx, maxy, px, py, ax, ay As Single
+
+        minx = Val(ctl(1, 0))
+        maxx = Val(ctl(ctl.Rows - 1, 0))
+        If maxx <= minx Then maxx = minx + 1
+        maxy = 1
+        For i = 1 To ctl.Rows - 1
+            If Val(ctl(i, 1)) > maxy Then maxy = Val(ctl(i, 1))
+        Next
+        escalax = (bmp.Width - 80) / (maxx - minx)
+        escalay = (bmp.Height - 40) / maxy
+
+        g.Clear(caja.BackColor)
+        ' Five values on each axis, with their grid lines.
+        For i = 0 To 4
+            x = 50 + i * (bmp.Width - 80) / 4
+            oy = bmp.Height - 30 - i * (bmp.Height - 40) / 4
+            g.DrawLine(Pens.LightGray, x, 10, x, bmp.Height - 30)
+            g.DrawLine(Pens.LightGray, 50, oy, bmp.Width - 30, oy)
+            g.DrawString(CStr(Math.Round(minx + i * (maxx - minx) / 4)), fnt, Brushes.Black, x - 15, bmp.Height - 25)
+            g.DrawString(Format(i * maxy / 4, "0.#"), fnt, Brushes.Black, 5, oy - 8)
+        Next
+        ' The curve, with the current row's point marked.
+        For i = 1 To ctl.Rows - 1
+            px = 50 + (Val(ctl(i, 0)) - minx) * escalax
+            py = bmp.Height - 30 - Val(ctl(i, 1)) * escalay
+            If i > 1 Then g.DrawLine(Pens.Blue, ax, ay, px, py)
+            g.FillRectangle(Brushes.Blue, px - 2, py - 2, 4, 4)
+            If i = ctl.Row Then g.FillEllipse(Brushes.Red, px - 4, py - 4, 8, 8)
+            ax = px
+            ay = py
+        Next
+
+        g.Dispose()
+        caja.Image = bmp
+
+    End Sub
+
     '*************************************************************************
     '
     '       Interpola el valor y2 a partir de y1,x1, y2 y x
@@ -101,8 +160,25 @@ Partial Friend Class frmIgnition
 	End Sub
 	
 	Public Sub mnAbout_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnAbout.Click
-        
+        MsgBox(Me.Text, MsgBoxStyle.Information, "About")
 	End Sub
+
+    Public Sub mnExit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnExit.Click
+        Me.Close()
+    End Sub
+
+    ' The menus have no shortcuts: the form previews Ctrl+N, Ctrl+O and Ctrl+S.
+    Private Sub frmIgnition_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+        If Not eventArgs.Control Then Exit Sub
+        Select Case eventArgs.KeyCode
+            Case Keys.N
+                Me.mnNew_Click(mnNew, New System.EventArgs())
+            Case Keys.O
+                Me.mnOpen_Click(mnOpen, New System.EventArgs())
+            Case Keys.S
+                Me.mnSave_Click(mnSave, New System.EventArgs())
+        End Select
+    End Sub
 	
 	Public Sub mnSave_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnSave.Popup
 		Call mnSave_Click(eventSender, eventArgs)
@@ -125,6 +201,39 @@ Partial Friend Class frmIgnition
 		GuardarFichero()
 
     End Sub
+
+    ''' <summary>
+    ''' Writes the map in the format CargarFichero reads: "key=value" for each grd3 row with a key,
+    ''' then the tables, "#adv_vs_gear" last.
+    ''' </summary>
+    Private Sub GuardarFichero()
+
+        filename = saveDialog.FileName
+        FileOpen(1, filename, OpenMode.Output)
+        For i = 1 To grd3.Rows - 1
+            If grd3(i, 0) <> "" Then PrintLine(1, grd3(i, 0) & "=" & grd3(i, 1))
+        Next
+        PrintLine(1, "#adv_vs_rpm=" & GuardarTabla(grd0))
+        PrintLine(1, "#adv_vs_tps=" & GuardarTabla(grd1))
+        PrintLine(1, "#adv_vs_gear=" & GuardarTabla(grd2))
+        FileClose(1)
+
+    End Sub
+
+    ''' <summary>
+    ''' The rows of ctl as "x:y" pairs joined by "|", as CargarTabla reads them.
+    ''' </summary>
+    Private Function GuardarTabla(ByVal ctl As grid) As String
+
+        Dim cadena As String = ""
+
+        For j As Integer = 1 To ctl.Rows - 1
+            If j > 1 Then cadena = cadena & "|"
+            cadena = cadena & ctl(j, 0) & ":" & ctl(j, 1)
+        Next
+        GuardarTabla = cadena
+
+    End Function
 	
 	Public Sub mnUpdate_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnUpdate.Popup
 		Call mnUpdate_Click(eventSender, eventArgs)
@@ -132,6 +241,33 @@ Partial Friend Class frmIgnition
 	
 	Public Sub mnUpdate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnUpdate.Click
 		GenerarTabla()
+    End Sub
+
+    ''' <summary>
+    ''' One row per rpm from min_rpm to max_rpm: the delay from the pickup pulse, "reference"
+    ''' degrees before top dead centre, to the spark at the curve's advance, in multiples of
+    ''' delay_multiple microseconds. Beyond the curve's ends the end point's advance holds.
+    ''' </summary>
+    Private Sub GenerarTabla()
+
+        Dim avance As Single
+
+        grdTable.Rows = 1
+        grdTable(0, 0) = "rpm"
+        grdTable(0, 1) = "delay"
+        For rpm = min_rpm To max_rpm Step rpm_step
+            avance = Val(grd0(grd0.Rows - 1, 1))
+            For i = 1 To grd0.Rows - 1
+                If Val(grd0(i, 0)) >= rpm Then
+                    avance = Val(grd0(i, 1))
+                    If i > 1 Then avance = interpolar(Val(grd0(i - 1, 0)), Val(grd0(i - 1, 1)), Val(grd0(i, 0)), avance, CSng(rpm))
+                    Exit For
+                End If
+            Next
+            ' (reference - advance) degrees at rpm * 6 degrees a second, in microseconds.
+            grdTable.AddItem(rpm & Chr(9) & CInt((reference - avance) / (rpm * 6) * 1000000 / delay_multiple))
+        Next
+
     End Sub
 
     Private Sub CargarToolBar()
@@ -304,6 +440,7 @@ Cancel:
 	
 	Public Sub mnNew_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnNew.Click
 		Call Nuevo()
+		DibujaTodo()
 	End Sub
 	
 	Private Sub Nuevo()
@@ -326,6 +463,45 @@ Cancel:
 
 		CargarGrid()
 	End Sub
+
+    ''' <summary>
+    ''' grd3 gets one row per parameter with its current value, grd0 the default curve (every rpm
+    ''' of the table at low_rpm_advance); grd1 and grd2 keep only their header rows.
+    ''' </summary>
+    Private Sub CargarGrid()
+
+        grd3.Rows = 1
+        grd3.ColWidth(0) = 2000
+        grd3(0, 0) = "parameter"
+        grd3(0, 1) = "value"
+        grd3.AddItem("reference" & Chr(9) & Trim(Str(reference)))
+        grd3.AddItem("low_rpm_advance" & Chr(9) & Trim(Str(low_rpm_advance)))
+        grd3.AddItem("min_rpm" & Chr(9) & min_rpm)
+        grd3.AddItem("max_rpm" & Chr(9) & max_rpm)
+        grd3.AddItem("rpm_step" & Chr(9) & rpm_step)
+        grd3.AddItem("prescaler" & Chr(9) & prescaler)
+        grd3.AddItem("delay_multiple" & Chr(9) & delay_multiple)
+        grd3.AddItem("low_rpm_multiple" & Chr(9) & low_rpm_multiple)
+        grd3.AddItem("scr_pulse" & Chr(9) & scr_pulse)
+        grd3.AddItem("silent_time" & Chr(9) & silent_time)
+        grd3.AddItem("pulse_polarity" & Chr(9) & pulse_polarity)
+        grd3.AddItem("min_engine_rpm" & Chr(9) & min_engine_rpm)
+
+        grd0.Rows = 1
+        grd0(0, 0) = "rpm"
+        grd0(0, 1) = "advance"
+        For rpm = min_rpm To max_rpm Step rpm_step
+            grd0.AddItem(rpm & Chr(9) & Trim(Str(low_rpm_advance)))
+        Next
+
+        grd1.Rows = 1
+        grd1(0, 0) = "tps"
+        grd1(0, 1) = "%"
+        grd2.Rows = 1
+        grd2(0, 0) = "gear"
+        grd2(0, 1) = "%"
+
+    End Sub
 	
 	''' <summary>
 	''' cadena holds "rpm:advance" pairs separated by "|". For example, "5500:30|6000:32" adds the
@@ -368,7 +544,7 @@ Cancel:
                 txtInfo.Text = "Time in microseconds after firing the SCR to prevent new triggers."
             Case "pulse_polarity"
                 txtInfo.Text = "Pulse from pickup / hall sensor polarity:" & vbCrLf & vbCrLf & "0 - pulses activates when voltage goes down (to ground)" & vbCrLf & "1 - pulses activates when voltage goes high (to vcc)"
-            Case "min_rpm"
+            Case "min_engine_rpm"
                 txtInfo.Text = "Minimum rpm value to consider the engine is runing, if rpm is under this value the circuit considers the engine is stoped"
             Case "min_period"
                 txtInfo.Text = "Minimum period value (high rpm) corresponding to the first value of the table"
@@ -415,6 +591,12 @@ Cancel:
     Private Sub grd2_ValidateText() Handles grd2.ValidateText
 
         dibujar1()
+
+    End Sub
+
+    Private Sub grd3_ValidateText()
+
+        Call CargarParametro(grd3.key, grd3(grd3.Row, 1))
 
     End Sub
 

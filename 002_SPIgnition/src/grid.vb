@@ -40,6 +40,18 @@ Public Class grid
 		Me.txtgrd.Visible = False
 	End Sub
 	
+	' Enter writes the box's text into the current cell; Escape only hides the box.
+	Private Sub txtgrd_KeyDown(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+		Select Case eventArgs.KeyCode
+			Case Keys.Return
+				Me.grd.Text = Me.txtgrd.Text
+				OcultaCaja()
+				RaiseEvent ValidateText()
+			Case Keys.Escape
+				OcultaCaja()
+		End Select
+	End Sub
+	
 	Private Sub grd_ClickEvent(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles grd.ClickEvent
 		ActivaCaja()
 	End Sub
