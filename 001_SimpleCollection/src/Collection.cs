@@ -152,12 +152,12 @@ public class List : IList
 
 	public bool IsSynchronized
 	{
-		get { return true; }
+		get { return false; }
 	}
 
 	public Object SyncRoot
 	{
-		get { return null; }  // just to keep the compiler happy
+		get { return this; }
 	}
 
 	public int Count
@@ -229,8 +229,10 @@ public class List : IList
 
 	public void RemoveAt(int index)
 	{
-		// RemoveAt with an out-of-range index passes null to _remove, which then dereferences it.
-		_remove(_node(index));
+		Node n = _node(index);
+		if (n == null)
+			throw new ArgumentOutOfRangeException("index");
+		_remove(n);
 	}
 
 	public virtual int IndexOf(object o)
@@ -388,7 +390,7 @@ public class StringCollection : List
         int i = 0;
         foreach (Object o in this)
         {
-            if (o.ToString() == value.ToString()) return i;
+            if (o?.ToString() == value?.ToString()) return i;
             i += 1;
         }
         return -1;  // element not found

@@ -140,14 +140,14 @@ Partial Friend Class frmIgnition
     ''' <summary>
     ''' Projects a point (x, y, height h) onto pic for an oblique view. x moves right and y moves
     ''' left from the centre, both rise by half their value, and 10 pixels of bottom margin are
-    ''' kept. With a 584 x 480 box, x = 100, y = 40 and h = 0 give nx = 352 and ny = 420. The
+    ''' kept. With a 584 x 480 box, x = 100, y = 40 and h = 0 give nx = 352 and ny = 400. The
     ''' results are rounded into Short.
     ''' </summary>
     Private Sub perspectiva(ByRef x As Short, ByRef y As Short, ByRef h As Short, ByRef nx As Short, ByRef ny As Short)
 
         nx = pic.Width / 2 + x - y
 
-        ny = pic.Height - (x / 2) - (y / 2) - h + 10
+        ny = pic.Height - (x / 2) - (y / 2) - h - 10
 
     End Sub
 
@@ -413,6 +413,12 @@ Cancel:
                 pulse_polarity = Val(s1)
             Case "min_engine_rpm"
                 min_engine_rpm = Val(s1)
+            Case "low_rpm_pulse"
+                low_rpm_pulse = Val(s1)
+            Case "high_rpm_multiple"
+                high_rpm_multiple = Val(s1)
+            Case "ignition_cut_off"
+                ignition_cut_off = Val(s1)
         End Select
 
     End Sub

@@ -10,6 +10,7 @@ Partial Class grid
 				components.Dispose()
 			End If
 		End If
+		MyBase.Dispose(disposing)
 	End Sub
 	
 	'Requerido por el Diseñador de Windows Forms

@@ -45,7 +45,8 @@ Public Class FrmIgnitionTests
     Private Shared Function Mapa() As String
         Dim ruta As String = Path.GetTempFileName()
         File.WriteAllText(ruta, "Reference=80" & vbCrLf & "min_rpm=6000" & vbCrLf & "max_rpm=7000" & vbCrLf &
-            "rpm_step=500" & vbCrLf & "delay_multiple=4" & vbCrLf & "#adv_vs_rpm=6000:20|7000:30" & vbCrLf &
+            "rpm_step=500" & vbCrLf & "delay_multiple=4" & vbCrLf & "low_rpm_pulse=30" & vbCrLf & "High_rpm_multiple=5" & vbCrLf &
+            "ignition_cut_off=1" & vbCrLf & "#adv_vs_rpm=6000:20|7000:30" & vbCrLf &
             "#adv_vs_tps=0:100" & vbCrLf & "#adv_vs_gear=1:50|2:60" & vbCrLf & "after=1" & vbCrLf)
         Return ruta
     End Function
@@ -61,6 +62,9 @@ Public Class FrmIgnitionTests
             Assert.Equal("12000", f.grd0(14, 0))
             Assert.Equal(1, f.grd1.Rows)
             Assert.NotNull(f.pic.Image)
+            ' Exit closes the window, which releases each grid with it.
+            f.mnExit_Click(f.mnExit, EventArgs.Empty)
+            Assert.True(f.grd0.IsDisposed)
         End Using
     End Sub
 
@@ -68,8 +72,12 @@ Public Class FrmIgnitionTests
     Public Sub Open_LoadsParametersTablesAndRegeneratesTheTable()
         Using f As frmIgnition = Abrir()
             Llamar(f, "CargarFichero", Mapa())
-            Assert.Equal("reference:80|min_rpm:6000|max_rpm:7000|rpm_step:500|delay_multiple:4|", Tabla(f.grd3))
+            Assert.Equal("reference:80|min_rpm:6000|max_rpm:7000|rpm_step:500|delay_multiple:4|low_rpm_pulse:30|" &
+                "high_rpm_multiple:5|ignition_cut_off:1|", Tabla(f.grd3))
             Assert.Equal(80.0!, Campo(f, "reference"))
+            Assert.Equal(30S, Campo(f, "low_rpm_pulse"))
+            Assert.Equal(5S, Campo(f, "high_rpm_multiple"))
+            Assert.Equal(1S, Campo(f, "ignition_cut_off"))
             Assert.Equal("6000:20|7000:30|", Tabla(f.grd0))
             Assert.Equal("0:100|", Tabla(f.grd1))
             Assert.Equal("1:50|2:60|", Tabla(f.grd2))
