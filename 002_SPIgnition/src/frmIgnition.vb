@@ -265,7 +265,7 @@ Partial Friend Class frmIgnition
                 End If
             Next
             ' (reference - advance) degrees at rpm * 6 degrees a second, in microseconds.
-            grdTable.AddItem(rpm & Chr(9) & CInt((reference - avance) / (rpm * 6) * 1000000 / delay_multiple))
+            grdTable.AddItem(rpm & vbTab & CInt((reference - avance) / (rpm * 6) * 1000000 / delay_multiple))
         Next
 
     End Sub
@@ -358,7 +358,7 @@ Cancel:
             If VB.Left(s0, 1) <> "#" Then
                 ' Every line goes into grd3, even unknown keys and blank ones. Only non-empty keys
                 ' are passed on to CargarParametro.
-                grd3.AddItem(s0 & Chr(9) & s1)
+                grd3.AddItem(s0 & vbTab & s1)
                 If s0 <> "" Then Call CargarParametro(s0, s1)
             Else
                 Select Case s0
@@ -480,24 +480,24 @@ Cancel:
         grd3.ColWidth(0) = 2000
         grd3(0, 0) = "parameter"
         grd3(0, 1) = "value"
-        grd3.AddItem("reference" & Chr(9) & Trim(Str(reference)))
-        grd3.AddItem("low_rpm_advance" & Chr(9) & Trim(Str(low_rpm_advance)))
-        grd3.AddItem("min_rpm" & Chr(9) & min_rpm)
-        grd3.AddItem("max_rpm" & Chr(9) & max_rpm)
-        grd3.AddItem("rpm_step" & Chr(9) & rpm_step)
-        grd3.AddItem("prescaler" & Chr(9) & prescaler)
-        grd3.AddItem("delay_multiple" & Chr(9) & delay_multiple)
-        grd3.AddItem("low_rpm_multiple" & Chr(9) & low_rpm_multiple)
-        grd3.AddItem("scr_pulse" & Chr(9) & scr_pulse)
-        grd3.AddItem("silent_time" & Chr(9) & silent_time)
-        grd3.AddItem("pulse_polarity" & Chr(9) & pulse_polarity)
-        grd3.AddItem("min_engine_rpm" & Chr(9) & min_engine_rpm)
+        grd3.AddItem("reference" & vbTab & Trim(Str(reference)))
+        grd3.AddItem("low_rpm_advance" & vbTab & Trim(Str(low_rpm_advance)))
+        grd3.AddItem("min_rpm" & vbTab & min_rpm)
+        grd3.AddItem("max_rpm" & vbTab & max_rpm)
+        grd3.AddItem("rpm_step" & vbTab & rpm_step)
+        grd3.AddItem("prescaler" & vbTab & prescaler)
+        grd3.AddItem("delay_multiple" & vbTab & delay_multiple)
+        grd3.AddItem("low_rpm_multiple" & vbTab & low_rpm_multiple)
+        grd3.AddItem("scr_pulse" & vbTab & scr_pulse)
+        grd3.AddItem("silent_time" & vbTab & silent_time)
+        grd3.AddItem("pulse_polarity" & vbTab & pulse_polarity)
+        grd3.AddItem("min_engine_rpm" & vbTab & min_engine_rpm)
 
         grd0.Rows = 1
         grd0(0, 0) = "rpm"
         grd0(0, 1) = "advance"
         For rpm = min_rpm To max_rpm Step rpm_step
-            grd0.AddItem(rpm & Chr(9) & Trim(Str(low_rpm_advance)))
+            grd0.AddItem(rpm & vbTab & Trim(Str(low_rpm_advance)))
         Next
 
         grd1.Rows = 1
@@ -524,7 +524,7 @@ Cancel:
             Do While cadena <> ""
                 parse(cadena, s0, "|")
                 parse(cadena, s1, ":")
-                .AddItem((cadena & Chr(9) & s1))
+                .AddItem((cadena & vbTab & s1))
                 cadena = s0
             Loop
 		End With

@@ -130,7 +130,7 @@ Public Class AxMSFlexGrid
 
     ' Adds a last row; its columns are split at tab.
     Public Sub AddItem(ByVal item As String)
-        Dim partes() As String = Split(item, Chr(9))
+        Dim partes() As String = Split(item, vbTab)
         m_Rows += 1
         For c As Integer = 0 To Math.Min(partes.Length, m_Cols) - 1
             textos(New Point(c, m_Rows - 1)) = partes(c)
