@@ -432,10 +432,10 @@ Cancel:
 		Dim pos As Short
 		
 		s1 = ""
-		pos = InStr((s0), c)
+		pos = InStr(s0, c)
 		If pos > 0 Then
-			s1 = Mid((s0), pos + 1)
-			s0 = VB.Left((s0), pos - 1)
+			s1 = Mid(s0, pos + 1)
+			s0 = VB.Left(s0, pos - 1)
 		End If
 		
 	End Sub
@@ -524,7 +524,7 @@ Cancel:
             Do While cadena <> ""
                 parse(cadena, s0, "|")
                 parse(cadena, s1, ":")
-                .AddItem((cadena & vbTab & s1))
+                .AddItem(cadena & vbTab & s1)
                 cadena = s0
             Loop
 		End With
