@@ -565,7 +565,7 @@ Cancel:
     ''' Buttons are told apart by ToolTipText, so these strings must match the ones set in
     ''' CargarToolBar. Separators have no text and fall through.
     ''' </summary>
-    Private Sub tool_ButtonClick1(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tool.ButtonClick
+    Private Sub tool_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tool.ButtonClick
 
         Select Case e.Button.ToolTipText
             Case "nuevo"
